@@ -21,12 +21,27 @@ Friend Module ThemeDrawing
     End Function
 End Module
 
+''' <summary>What the Fenbezo controls share: the settings that the designer sets on each, and their own drawing.</summary>
+Public Class FenbezoControl
+    Inherits Control
+
+    Public Property Colors As Bloom()
+    Public Property Customization As String
+    Public Property NoRounding As Boolean
+    Public Property Transparent As Boolean
+    Public Property Image As Image
+
+    Public Sub New()
+        SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
+    End Sub
+End Class
+
 ''' <summary>
 ''' The themed body of a borderless form: it fills the form, draws the header with the title, and lets
 ''' the user move the form by its header and resize it by its edges.
 ''' </summary>
 Public Class FenbezoForm
-    Inherits ContainerControl
+    Inherits FenbezoControl
 
     Private Const HeaderHeight As Integer = 38
     Private Const Grip As Integer = 6
@@ -36,23 +51,14 @@ Public Class FenbezoForm
     Private dragOrigin As Point
     Private dragBounds As Rectangle
 
-    Public Property Colors As Bloom()
-    Public Property Customization As String
     Public Property SmartBounds As Boolean
-    Public Property Transparent As Boolean
-    Public Property NoRounding As Boolean
     Public Property Movable As Boolean
     Public Property Sizable As Boolean
     Public Property ShowIcon As Boolean
     Public Property Icon As Icon
-    Public Property Image As Image
     Public Property BorderStyle As FormBorderStyle
     Public Property StartPosition As FormStartPosition
     Public Property TransparencyKey As Color
-
-    Public Sub New()
-        SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
-    End Sub
 
     ' The form takes its border style, start position and transparency key from here, and the icon
     ' only when one is set here, so that the form's own icon stays.
@@ -109,11 +115,11 @@ Public Class FenbezoForm
     ' pointer on the screen, as the form moves under it.
     Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
         MyBase.OnMouseDown(e)
-        If e.Button <> MouseButtons.Left OrElse ParentForm Is Nothing Then Return
+        If e.Button <> MouseButtons.Left Then Return
         dragEdges = EdgesAt(e.Location)
         dragging = dragEdges <> AnchorStyles.None OrElse (Movable AndAlso e.Y < HeaderHeight)
         dragOrigin = Cursor.Position
-        dragBounds = ParentForm.Bounds
+        dragBounds = FindForm().Bounds
     End Sub
 
     Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
@@ -126,7 +132,7 @@ Public Class FenbezoForm
         If dragEdges.HasFlag(AnchorStyles.Right) Then b.Width += dx
         If dragEdges.HasFlag(AnchorStyles.Top) Then b.Y += dy : b.Height -= dy
         If dragEdges.HasFlag(AnchorStyles.Bottom) Then b.Height += dy
-        ParentForm.Bounds = b
+        FindForm().Bounds = b
     End Sub
 
     Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
@@ -137,18 +143,11 @@ End Class
 
 ''' <summary>A themed frame around a real TextBox, which holds the text.</summary>
 Public Class FenbezoTextBox
-    Inherits Control
+    Inherits FenbezoControl
 
     Private ReadOnly box As New TextBox With {.BorderStyle = BorderStyle.None, .BackColor = HeaderColor, .ForeColor = Color.Gainsboro}
 
-    Public Property Colors As Bloom()
-    Public Property Customization As String
-    Public Property NoRounding As Boolean
-    Public Property Transparent As Boolean
-    Public Property Image As Image
-
     Public Sub New()
-        SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
         BackColor = HeaderColor
         Controls.Add(box)
     End Sub
@@ -233,19 +232,13 @@ End Class
 
 ''' <summary>The caption buttons: minimize, maximize and close, each shown when its state is set.</summary>
 Public Class FenbezoControlButton
-    Inherits Control
+    Inherits FenbezoControl
 
-    Public Property Colors As Bloom()
-    Public Property Customization As String
-    Public Property NoRounding As Boolean
-    Public Property Transparent As Boolean
-    Public Property Image As Image
     Public Property StateMinimize As Boolean
     Public Property StateMaximize As Boolean
     Public Property StateClose As Boolean
 
     Public Sub New()
-        SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
         BackColor = HeaderColor
         Cursor = Cursors.Hand
     End Sub
