@@ -11,8 +11,8 @@ Public Class frmMain
     Dim uiUpdateLocker As Object = New Object()
 
     ''' <summary>
-    ''' Runs the UI update on the form's thread, because ZipForge raises its progress events on the
-    ''' background worker thread. Invoke blocks until the update is done.
+    ''' Runs the UI update or read on the form's thread, because DoWork and ZipForge's progress events
+    ''' run on the background worker thread. Invoke blocks until it is done.
     ''' </summary>
     Private Sub Worker(uiUpdate As Action)
         SyncLock uiUpdateLocker
@@ -59,9 +59,9 @@ Public Class frmMain
             ' The archive data is carried inside this executable, so the running exe file itself
             ' is opened, for reading only.
             zipExtractor.FileName = Application.ExecutablePath
-            zipExtractor.Password = txtPassword.Text
+            Worker(Sub() zipExtractor.Password = txtPassword.Text)
             zipExtractor.OpenArchive(System.IO.FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-            zipExtractor.BaseDir = txtExtractFolder.Text
+            Worker(Sub() zipExtractor.BaseDir = txtExtractFolder.Text)
             ' Files that already exist in the target folder are replaced without asking.
             zipExtractor.Options.Overwrite = OverwriteMode.Always
             zipExtractor.ExtractFiles("*.*")
@@ -77,11 +77,15 @@ Public Class frmMain
             End If
 
 
+        Finally
+            ' Also after a failure, so the exe file is not left open.
+            zipExtractor.CloseArchive()
         End Try
     End Sub
 
     Private Sub bwExtract_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bwExtract.RunWorkerCompleted
         progMain.Value = 0
+        If e.Error IsNot Nothing Then errorMessage = e.Error.Message
         MsgBox(errorMessage, vbInformation, "Extract")
         txtPassword.Enabled = True
         btnExtractFiles.Enabled = True

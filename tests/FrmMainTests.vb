@@ -104,6 +104,13 @@ Public Class FrmMainTests
             frm.txtExtractFolder.Text = target
             Assert.Equal({"Wrong password!"}, Extract(frm, "wrong"))
             Assert.Equal("old", File.ReadAllText(Path.Combine(target, "a.txt")))
+            ' The archive is closed after a failure too: nothing holds this exe open.
+            File.Open(Exe, FileMode.Open, FileAccess.Read, FileShare.None).Dispose()
+            ' A failure that is no archive error, here a file in the way of a folder, is shown too.
+            File.WriteAllText(Path.Combine(target, "sub"), "in the way")
+            Dim failed = Assert.Single(Extract(frm, "secret"))
+            Assert.Contains("sub", failed)
+            File.Delete(Path.Combine(target, "sub"))
             Dim progress As New List(Of Integer) From {0}
             AddHandler frm.progMain.Invalidated, Sub() If progress.Last() <> frm.progMain.Value Then progress.Add(frm.progMain.Value)
             Assert.Equal({"Extract Files Complete!"}, Extract(frm, "secret"))
