@@ -24,7 +24,7 @@ Public Class frmMain
         End SyncLock
     End Sub
 
-    Public Sub archvie_OnOverallProgress(sender As Object, progress As Double, timeElapsed As TimeSpan, timeLeft As TimeSpan, operation As ProcessOperation, progressPhase As ProgressPhase, ByRef cancel As Boolean) Handles zipExtractor.OnOverallProgress
+    Public Sub archiver_OnOverallProgress(sender As Object, progress As Double, timeElapsed As TimeSpan, timeLeft As TimeSpan, operation As ProcessOperation, progressPhase As ProgressPhase, ByRef cancel As Boolean) Handles zipExtractor.OnOverallProgress
         ' The progress value is a percentage from 0 to 100, which matches progMain.Maximum. CInt
         ' rounds it, so 42.6 becomes 43.
         Worker(Sub() progMain.Value = CInt(progress))
