@@ -14,10 +14,10 @@ Public Class frmMain
     ''' Runs the UI update or read on the form's thread, because DoWork and ZipForge's progress events
     ''' run on the background worker thread. Invoke blocks until it is done.
     ''' </summary>
-    Private Sub Worker(uiUpdate As Action)
+    Private Sub RunOnFormThread(uiUpdate As Action)
         SyncLock uiUpdateLocker
             If InvokeRequired Then
-                Invoke(New MethodInvoker(Sub() uiUpdate()))
+                Invoke(uiUpdate)
             Else
                 uiUpdate()
             End If
@@ -27,7 +27,7 @@ Public Class frmMain
     Public Sub archiver_OnOverallProgress(sender As Object, progress As Double, timeElapsed As TimeSpan, timeLeft As TimeSpan, operation As ProcessOperation, progressPhase As ProgressPhase, ByRef cancel As Boolean) Handles zipExtractor.OnOverallProgress
         ' The progress value is a percentage from 0 to 100, which matches progMain.Maximum. CInt
         ' rounds it, so 42.6 becomes 43.
-        Worker(Sub() progMain.Value = CInt(progress))
+        RunOnFormThread(Sub() progMain.Value = CInt(progress))
     End Sub
 
     Public Sub archiver_OnFileProgress(sender As Object, fileName As String, progress As Double, timeElapsed As TimeSpan, timeLeft As TimeSpan, operation As ProcessOperation, progressPhase As ProgressPhase, ByRef cancel As Boolean) Handles zipExtractor.OnFileProgress
@@ -59,9 +59,9 @@ Public Class frmMain
             ' The archive data is carried inside this executable, so the running exe file itself
             ' is opened, for reading only.
             zipExtractor.FileName = Application.ExecutablePath
-            Worker(Sub() zipExtractor.Password = txtPassword.Text)
+            RunOnFormThread(Sub() zipExtractor.Password = txtPassword.Text)
             zipExtractor.OpenArchive(System.IO.FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-            Worker(Sub() zipExtractor.BaseDir = txtExtractFolder.Text)
+            RunOnFormThread(Sub() zipExtractor.BaseDir = txtExtractFolder.Text)
             ' Files that already exist in the target folder are replaced without asking.
             zipExtractor.Options.Overwrite = OverwriteMode.Always
             zipExtractor.ExtractFiles("*.*")
